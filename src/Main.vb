@@ -131,7 +131,7 @@ Public Class Main
                         Case "4"
                             cboPoint.Text = "4"
                         Case Else
-                            cboSpeed.Text = ""
+                            cboPoint.Text = ""
                     End Select
                     cboStation.Text = inByte(3).ToString()
                     MessageBox.Show("顯示器，讀取完畢 !!", "讀取參數", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -340,8 +340,10 @@ Public Class Main
 
             ' Sizes inByte to exactly the bytes received. When nothing arrived, inByte becomes
             ' empty, and callers report that as a timeout.
+            ' Mono's SerialPort.Read waits for data even when asked for no bytes, so an empty
+            ' reply is not read.
             ReDim inByte(RS232.BytesToRead - 1)
-            RS232.Read(inByte, 0, RS232.BytesToRead)  '將讀出資料放入inByte中
+            If inByte.Length > 0 Then RS232.Read(inByte, 0, RS232.BytesToRead) '將讀出資料放入inByte中
         Catch ex As Exception
             MessageBox.Show(ex.Message, "通訊異常", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
