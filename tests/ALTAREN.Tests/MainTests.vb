@@ -11,6 +11,11 @@ Public Class MainTests
     Private ReadOnly form As ALTAREN.Main
 
     Public Sub New()
+        settings.FormX = 40
+        settings.FormY = 30
+        settings.ComPort = AppEnd
+        settings.ComSpeed = "19200"
+        form = New ALTAREN.Main
         IO.File.Delete(AppEnd)
         IO.File.Delete(DevEnd)
         cable = Process.Start("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", AppEnd, DevEnd))
@@ -19,11 +24,6 @@ Public Class MainTests
         Loop
         dev = New SerialPort(DevEnd) With {.ReadTimeout = 2000}
         dev.Open()
-        settings.FormX = 40
-        settings.FormY = 30
-        settings.ComPort = AppEnd
-        settings.ComSpeed = "19200"
-        form = New ALTAREN.Main
         form.Show()
     End Sub
 
@@ -38,11 +38,11 @@ Public Class MainTests
     ' Takes the next bytes the program sends and answers them with reply, if any.
     Private Function Device(ByVal reply() As Byte) As Task(Of Byte())
         Return Task.Factory.StartNew(Function()
-                            Dim buf(63) As Byte
-                            Dim n As Integer = dev.Read(buf, 0, buf.Length)
-                            If reply IsNot Nothing Then dev.Write(reply, 0, reply.Length)
-                            Return buf.Take(n).ToArray()
-                        End Function, TaskCreationOptions.LongRunning)
+                                         Dim buf(63) As Byte
+                                         Dim n As Integer = dev.Read(buf, 0, buf.Length)
+                                         If reply IsNot Nothing Then dev.Write(reply, 0, reply.Length)
+                                         Return buf.Take(n).ToArray()
+                                     End Function, TaskCreationOptions.LongRunning)
     End Function
 
     ' Runs action, answering each message box it opens with reply and each other dialog with its
