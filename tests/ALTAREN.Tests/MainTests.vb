@@ -192,12 +192,13 @@ Public Class MainTests
         OpenPort()
         form.tkbData.Value = -12
         Raise(form.tkbData, "OnScroll", EventArgs.Empty)
+        Dim release As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
         Dim got As Task(Of Byte()) = Device(Nothing)
-        Raise(form.tkbData, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Raise(form.tkbData, "OnMouseUp", release)
         Assert.Equal("-12", Encoding.ASCII.GetString(got.Result))
 
         form.btnStop.PerformClick()
-        Dim texts As List(Of String) = Answer(Sub() Raise(form.tkbData, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Dim texts As List(Of String) = Answer(Sub() Raise(form.tkbData, "OnMouseUp", release))
         Assert.Contains("通訊埠尚未開啟", Assert.Single(texts))
     End Sub
 
