@@ -343,8 +343,10 @@ Public Class Main
             ' Mono's SerialPort.Read waits for data even when asked for no bytes, so an empty
             ' reply is not read.
             ReDim inByte(RS232.BytesToRead - 1)
-            If inByte.Length > 0 Then RS232.Read(inByte, 0, RS232.BytesToRead) '將讀出資料放入inByte中
+            If inByte.Length > 0 Then RS232.Read(inByte, 0, inByte.Length) '將讀出資料放入inByte中
         Catch ex As Exception
+            ' A failed exchange leaves no reply, so callers do not take the previous one as fresh.
+            ReDim inByte(-1)
             MessageBox.Show(ex.Message, "通訊異常", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -31,7 +31,7 @@ Public Class MainTests
         If form.RS232 IsNot Nothing Then form.RS232.Close()
         form.Dispose()
         dev.Close()
-        cable.Kill()
+        If Not cable.HasExited Then cable.Kill()
         cable.WaitForExit()
     End Sub
 
@@ -134,14 +134,21 @@ Public Class MainTests
     <Fact>
     Public Sub ReadFillsBoxesOrReportsBadOrMissingReply()
         OpenPort()
+        Assert.Contains("不正確", ReadWith({2, 4, 2, 17, 4}))
+        Assert.Contains("愈時", ReadWith(Nothing))
+
         Assert.Contains("讀取完畢", ReadWith({2, 4, 2, 17, 3}))
         Assert.Equal({"38400", "2", "17"}, {form.cboSpeed.Text, form.cboPoint.Text, form.cboStation.Text})
 
         Assert.Contains("讀取完畢", ReadWith({2, 2, 9, 5, 3}))
         Assert.Equal({"9600", "", "5"}, {form.cboSpeed.Text, form.cboPoint.Text, form.cboStation.Text})
 
-        Assert.Contains("不正確", ReadWith({2, 4, 2, 17, 4}))
-        Assert.Contains("愈時", ReadWith(Nothing))
+        ' The cable is pulled after a good reply: the failure is reported, not that reply again.
+        cable.Kill()
+        cable.WaitForExit()
+        Dim texts As List(Of String) = Answer(Sub() form.btnRead.PerformClick())
+        Assert.Contains("愈時", texts.Last())
+        Assert.Equal("", form.cboStation.Text)
     End Sub
 
     <Fact>
