@@ -65,7 +65,7 @@ Public Class Main
 
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         Try
-            If Not ((RS232) Is Nothing) AndAlso RS232.IsOpen Then
+            If RS232 IsNot Nothing AndAlso RS232.IsOpen Then
                 RS232.Dispose()
                 RS232.Close()
             End If
@@ -76,7 +76,7 @@ Public Class Main
     End Sub
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
-        If ((RS232 Is Nothing)) OrElse Not RS232.IsOpen Then
+        If RS232 Is Nothing OrElse Not RS232.IsOpen Then
             MessageBox.Show("通訊埠尚未開啟 !!", "傳送", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -165,7 +165,7 @@ Public Class Main
             Exit Sub
         End If
 
-        If ((RS232 Is Nothing)) OrElse Not RS232.IsOpen Then
+        If RS232 Is Nothing OrElse Not RS232.IsOpen Then
             MessageBox.Show("通訊埠尚未開啟 !!", "傳送", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -177,8 +177,8 @@ Public Class Main
             outByte(1) = &H3D                           '=
             ' Sends the list index as the device code, so the item order in the designer must
             ' match the device's code order.
-            outByte(2) = CByte((cboSpeed.SelectedIndex))   '0~6
-            outByte(3) = CByte((cboPoint.SelectedIndex))   '0~4
+            outByte(2) = CByte(cboSpeed.SelectedIndex)     '0~6
+            outByte(3) = CByte(cboPoint.SelectedIndex)     '0~4
             ' Station items are 0 to 255, so the value always fits in one byte.
             outByte(4) = CByte(cboStation.Text)         '0~255
             outByte(5) = 3                              'End
@@ -205,7 +205,7 @@ Public Class Main
             Exit Sub
         End If
 
-        If ((RS232 Is Nothing)) OrElse Not RS232.IsOpen Then
+        If RS232 Is Nothing OrElse Not RS232.IsOpen Then
             MessageBox.Show("通訊埠尚未開啟 !!", "傳送", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -388,7 +388,7 @@ Public Class Main
     End Sub
 
     Public Sub Bar232()
-        If ((RS232 Is Nothing)) OrElse Not RS232.IsOpen Then
+        If RS232 Is Nothing OrElse Not RS232.IsOpen Then
             MessageBox.Show("通訊埠尚未開啟 !!", "傳送", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
