@@ -317,8 +317,8 @@ Public Class Main
     ''' </summary>
     Public Sub SendData(ByVal sBuf() As Byte, ByVal TimeOut As Integer, ByVal Delay As Integer)
         'sBuf為傳送出去的資料，timeout為設定連線時間上限，Delay為設定資料接收的時間間隔
-        Dim i As Integer
-        i = Environment.TickCount
+        Dim StartT As Integer
+        StartT = Environment.TickCount
         Try
             ' Drops bytes left in the input buffer so they are not read as part of this reply.
             RS232.DiscardInBuffer()
@@ -336,7 +336,7 @@ Public Class Main
                 ' Pumps form messages so the window stays responsive during the wait.
                 Application.DoEvents()
                 Thread.Sleep(10)
-            Loop Until (Environment.TickCount - i) > TimeOut
+            Loop Until (Environment.TickCount - StartT) > TimeOut
 
             ' Sizes inByte to exactly the bytes received. When nothing arrived, inByte becomes
             ' empty, and callers report that as a timeout.
